@@ -41,7 +41,7 @@ Module Farben
 
         s.Close()
 
-        Farben.color1 = Color.FromArgb(r1, g1, b1) 'battery low ACLine
+        Farben.color1 = Color.FromArgb(r1, g1, b1) 'standard colour; color2 is battery low
         Farben.color2 = Color.FromArgb(r2, g2, b2)
         Farben.color3 = Color.FromArgb(r3, g3, b3)
         Farben.color4 = Color.FromArgb(r4, g4, b4)

@@ -37,7 +37,7 @@ Module Module1
                 If getword <= 30 And gethzz = False And gethza = 0 Then
                     gethzz = True
                     getblend = False
-                    setcolor(color1, False)
+                    setcolor(color2, False)
                 End If
             End If
 

@@ -239,7 +239,7 @@ Module cerun501
     Public Function apath() As Object
 
         Dim appName As Object
-        appName = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+        appName = System.IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase).LocalPath)
 
         'Gehe sicher das die Pfadangabe mit einem \ endet.
         If Mid(appName, Len(appName)) <> "\" Then
