@@ -17,6 +17,13 @@ Public Class Form1
 
     End Sub
 
+    Private Sub PictureBox1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' The colour under the pointer becomes the standard colour and the bars change at once.
+        If e.X < 0 Or e.Y < 0 Or e.X >= bmpx.Width Or e.Y >= bmpx.Height Then Exit Sub
+        Button1.BackColor = bmpx.GetPixel(e.X, e.Y)
+        setcolor(Button1.BackColor, swx)
+    End Sub
+
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'Closing Form1
         speicherncolor()
@@ -71,7 +78,7 @@ Public Class Form1
             cx4.Enabled = False
             cx5.Enabled = False
         End If
-        ShareReg()
+        msgShare()
 
 
     End Sub

@@ -164,24 +164,6 @@ Module Module1
         Return sw
     End Function
 
-    Sub setcolor(ByVal farbex As System.Drawing.Color, ByVal sw As Boolean)
-        On Error Resume Next
-        Dim r, g, b, hsv
-        r = farbex.R
-        g = farbex.G
-        b = farbex.B
-        hsv = Farben.RGBtoHSV(r, g, b, sw)
-
-        ' BaseHue is written as a DWord under the local machine key. sw picks which formula
-        ' RGBtoHSV uses.
-        Dim CustomerKey As RegistryKey = Registry.LocalMachine.OpenSubKey("\Software\Microsoft\Color", True)
-
-        Call CustomerKey.SetValue("BaseHue", hsv, RegistryValueKind.DWord)
-        Call CustomerKey.Close()
-
-
-    End Sub
-
     Function anrufe()
         On Error Resume Next
         Dim caller, sw
@@ -194,4 +176,33 @@ Module Module1
 
     End Function
 
+End Module
+
+Partial Module cerun501
+    Public cx1, cx2, cx3, cx4, cx5 As Boolean
+
+    ''' <summary>
+    ''' The six lines of settings.ini are read in this fixed order and turned into Booleans. If the
+    ''' file or a line cannot be read or converted, that step is skipped and the flag keeps its
+    ''' earlier value.
+    ''' </summary>
+    Public Sub lesenx()
+        On Error Resume Next
+        Pfad = apath()
+        Dim ds As System.IO.StreamReader
+        Dim Datei4 As String
+        Datei4 = Pfad & "settings.ini"
+        ds = New System.IO.StreamReader(Datei4, System.Text.Encoding.Default)
+        cx1 = ds.ReadLine()
+        cx2 = ds.ReadLine()
+        cx3 = ds.ReadLine()
+        cx4 = ds.ReadLine()
+        cx5 = ds.ReadLine()
+        checkx = ds.ReadLine()
+        ds.Close()
+
+
+
+
+    End Sub
 End Module

@@ -25,7 +25,7 @@ Module cerun501
     Public Const MOUSEEVENTF_MOVE = &H1
     Public Const MOUSEEVENTF_LEFTDOWN = &H2
     Public checkport As Boolean
-    Public cx1, cx2, cx3, cx4, cx5, checkx As Boolean
+    Public checkx As Boolean
     Public lonx, latx, m6, f6 As Object
 
     Public Declare Function CreateProcess Lib "Coredll.dll" Alias "CreateProcessW" (ByVal lpApplicationName As String, ByVal lpCommandLine As String, ByVal lpProcessAttributes As Integer, ByVal lpThreadAttributes As Integer, ByVal bInheritHandles As Integer, ByVal dwCreationFlags As Integer, ByVal lpEnvironment As Integer, ByVal lpCurrentDirectory As Integer, ByVal lpStartupInfo As Integer, ByVal lpProcessInformation As Integer) As Integer
@@ -131,30 +131,6 @@ Module cerun501
 
 
     Public Declare Function GetSystemPowerStatusEx Lib "coredll" (ByRef lpSystemPowerStatus As SYSTEM_POWER_STATUS) As Integer
-    ''' <summary>
-    ''' The six lines of settings.ini are read in this fixed order and turned into Booleans. If the
-    ''' file or a line cannot be read or converted, that step is skipped and the flag keeps its
-    ''' earlier value.
-    ''' </summary>
-    Public Sub lesenx()
-        On Error Resume Next
-        Pfad = apath()
-        Dim ds As System.IO.StreamReader
-        Dim Datei4 As String
-        Datei4 = Pfad & "settings.ini"
-        ds = New System.IO.StreamReader(Datei4, System.Text.Encoding.Default)
-        cx1 = ds.ReadLine()
-        cx2 = ds.ReadLine()
-        cx3 = ds.ReadLine()
-        cx4 = ds.ReadLine()
-        cx5 = ds.ReadLine()
-        checkx = ds.ReadLine()
-        ds.Close()
-
-
-
-
-    End Sub
 
 
     ''' <summary>
@@ -373,4 +349,22 @@ Module cerun501
         Return SS.ACLineStatus
 
     End Function
+
+    Sub setcolor(ByVal farbex As System.Drawing.Color, ByVal sw As Boolean)
+        On Error Resume Next
+        Dim r, g, b, hsv
+        r = farbex.R
+        g = farbex.G
+        b = farbex.B
+        hsv = Farben.RGBtoHSV(r, g, b, sw)
+
+        ' BaseHue is written as a DWord under the local machine key. sw picks which formula
+        ' RGBtoHSV uses.
+        Dim CustomerKey As RegistryKey = Registry.LocalMachine.OpenSubKey("\Software\Microsoft\Color", True)
+
+        Call CustomerKey.SetValue("BaseHue", hsv, RegistryValueKind.DWord)
+        Call CustomerKey.Close()
+
+
+    End Sub
 End Module
