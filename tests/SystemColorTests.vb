@@ -19,7 +19,7 @@ Public Class SystemColorTests
     End Sub
 
     Private Sub AnswerMessageBoxes(ByVal sender As Object, ByVal e As EventArgs)
-        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) Not TypeOf f Is SystemColor.Form1).ToList()
+        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Dim text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
             messages.Add(box.Text & " " & text)
             box.Close()
@@ -65,22 +65,22 @@ Public Class SystemColorTests
         Assert.Equal(exitText, form.MenuItem1.Text)
     End Sub
 
-    Private Sub MovePointer(ByVal x As Integer)
+    Private Shared Sub MovePointer(ByVal field As PictureBox, ByVal x As Integer)
         GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(form.PictureBox1, {New MouseEventArgs(MouseButtons.None, 0, x, 18, 0)})
+            .Invoke(field, {New MouseEventArgs(MouseButtons.None, 0, x, 18, 0)})
     End Sub
 
     <Fact>
     Public Sub PointerOnTheColourFieldSetsTheStandardColourAtOnce()
         OpenForm1()
         ColorServerTests.ColorKey().SetValue("BaseHue", 0, Microsoft.Win32.RegistryValueKind.DWord)
-        MovePointer(80)
+        MovePointer(form.PictureBox1, 80)
         Dim picked = form.bmpx.GetPixel(80, 18)
         Assert.Equal(picked, form.Button1.BackColor)
         Assert.True(picked.G > 200 And picked.R < 20, "the field is green a third of the way")
         Assert.Equal(CInt(SystemColor.Farben.RGBtoHSV(picked.R, picked.G, picked.B, False)), ColorServerTests.ColorKey().GetValue("BaseHue"))
         ' Off the image nothing changes.
-        MovePointer(240)
+        MovePointer(form.PictureBox1, 240)
         Assert.Equal(picked, form.Button1.BackColor)
     End Sub
 
@@ -98,6 +98,31 @@ Public Class SystemColorTests
             Diagnostics.Process.GetProcessById(CInt(Path.GetFileName(server))).Kill()
         Next
         Assert.Single(servers)
+    End Sub
+
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub Button3sColourDialogGivesButton3TheChosenColourOnOK(ByVal ok As Boolean)
+        ColorServerTests.WriteLines("settings.ini", "False", "False", "False", "False", "False", "False")
+        OpenForm1()
+        Dim shown, chosen As Color
+        AddHandler answer.Tick,
+            Sub()
+                For Each dialog In Application.OpenForms.OfType(Of SystemColor.Form5).ToList()
+                    shown = dialog.Button1.BackColor
+                    MovePointer(dialog.PictureBox1, 160)
+                    chosen = dialog.Button1.BackColor
+                    If ok Then dialog.Button2.PerformClick() Else dialog.Close()
+                Next
+            End Sub
+        form.Button3.PerformClick()
+        Assert.Equal(Color.FromArgb(0, 255, 0).ToArgb(), shown.ToArgb())
+        Assert.True(chosen.B > 200 And chosen.G < 20, "the field is blue two thirds of the way")
+        Dim expected = If(ok, chosen, Color.FromArgb(0, 255, 0))
+        Assert.Equal(expected.ToArgb(), form.Button3.BackColor.ToArgb())
+        form.MenuItem1.PerformClick()
+        Assert.Equal({expected.R.ToString(), expected.G.ToString(), expected.B.ToString()}, Lines("color.ini").Skip(7).Take(3))
     End Sub
 
     <Fact>
