@@ -40,8 +40,9 @@ static int is_type(const char *dir, const char *name, const char *type) {
 }
 
 /* Battery percent and AC line from a folder laid out like /sys/class/power_supply;
-   COREDLL_POWER_SUPPLY points at another one. 255 stands for unknown, as on the phone. */
-int GetSystemPowerStatusEx(SYSTEM_POWER_STATUS *status) {
+   COREDLL_POWER_SUPPLY points at another one. 255 stands for unknown, as on the phone.
+   The files are read on every call, so update, the ask for fresh values, always holds. */
+int GetSystemPowerStatusEx(SYSTEM_POWER_STATUS *status, int update) {
     const char *dir = getenv("COREDLL_POWER_SUPPLY");
     if (!dir) dir = "/sys/class/power_supply";
     memset(status, 0, sizeof *status);

@@ -54,6 +54,20 @@ Public Class ColorServerTests
         Assert.Equal(256, CInt(ColorKey().GetValue("BaseHue")))
     End Sub
 
+    <Fact>
+    Public Sub MissingCountsReadAsNone()
+        ' With no mail count, one unread SMS is one message and none is none, so the SMS event
+        ' clears; no missed-call count is no missed call.
+        Dim messages = Registry.CurrentUser.CreateSubKey("System\State\Messages")
+        messages.CreateSubKey("OtherEmail\Unread").DeleteValue("Count", False)
+        messages.CreateSubKey("sms\Unread").SetValue("Count", 1, RegistryValueKind.DWord)
+        Assert.Equal(1, CInt(ColorServer.Module1.getsms()))
+        messages.CreateSubKey("sms\Unread").SetValue("Count", 0, RegistryValueKind.DWord)
+        Assert.Equal(0, CInt(ColorServer.Module1.getsms()))
+        Registry.CurrentUser.CreateSubKey("System\State\Phone").DeleteValue("Missed Call Count", False)
+        Assert.Equal(0, CInt(ColorServer.Module1.anrufe()))
+    End Sub
+
     <Theory>
     <InlineData(255, 0, 0, False, 256)>
     <InlineData(0, 255, 0, False, 336)>

@@ -118,10 +118,9 @@ Module Module1
 
         Dim CustomerKey As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\sms\Unread", False)
         Dim CustomerKey2 As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\OtherEmail\Unread", False)
-        ' A missing Count value reads as -1, so the sum can be negative but is never taken as
-        ' unread mail.
-        smszahl = CustomerKey.GetValue("Count", -1)
-        emailzahl = CustomerKey2.GetValue("Count", -1)
+        ' A missing Count value reads as 0, so it adds nothing to the sum.
+        smszahl = CustomerKey.GetValue("Count", 0)
+        emailzahl = CustomerKey2.GetValue("Count", 0)
         CustomerKey.Close()
         CustomerKey2.Close()
         token = smszahl + emailzahl
@@ -169,8 +168,8 @@ Module Module1
         Dim caller, sw
         Dim un As RegistryKey = Registry.CurrentUser.OpenSubKey("\System\State\Phone", False)
 
-        ' A missing value reads as -1, which Main treats as no missed calls.
-        caller = un.GetValue("Missed Call Count", -1)
+        ' A missing value reads as 0: no missed calls.
+        caller = un.GetValue("Missed Call Count", 0)
         un.Close()
         Return caller
 

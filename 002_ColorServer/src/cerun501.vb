@@ -130,7 +130,7 @@ Module cerun501
 
 
 
-    Public Declare Function GetSystemPowerStatusEx Lib "coredll" (ByRef lpSystemPowerStatus As SYSTEM_POWER_STATUS) As Integer
+    Public Declare Function GetSystemPowerStatusEx Lib "coredll" (ByRef lpSystemPowerStatus As SYSTEM_POWER_STATUS, ByVal fUpdate As Boolean) As Integer
 
 
     ''' <summary>
@@ -339,13 +339,13 @@ Module cerun501
         Dim SS As New SYSTEM_POWER_STATUS
         ' The return value is not checked; if the call fails, the structure stays zeroed and 0 is
         ' returned.
-        GetSystemPowerStatusEx(SS)
+        GetSystemPowerStatusEx(SS, True)
         Return SS.BatteryPercent
     End Function
     Public Function getBattACLine() As Integer
         On Error Resume Next
         Dim SS As New SYSTEM_POWER_STATUS
-        GetSystemPowerStatusEx(SS)
+        GetSystemPowerStatusEx(SS, True)
         Return SS.ACLineStatus
 
     End Function
