@@ -8,8 +8,8 @@ Module Module1
         ' Any failing call, such as a missing registry key or settings file, is skipped and the
         ' loop carries on.
         On Error Resume Next
-        Dim getword, getblend, getbtx, gethza, gethzz, getcall
-        Dim getidle, getwet, gethza1, getwlanx, getgram, getdiell
+        Dim battPercent, standardShown, btOn, acLine, battShown, unread
+        Dim missedCalls, callsShown, smsShown, wlanOn, wlanShown, btShown
 
         Dim neuicon As New OpenNETCF.Windows.Forms.NotifyIcon
 
@@ -29,34 +29,34 @@ Module Module1
 
 
             If cx1 = True Then
-                getword = getBattProzent()
-                gethza = getBattACLine()
+                battPercent = getBattProzent()
+                acLine = getBattACLine()
 
                 ' The battery color applies only at 30 percent or below and off the charger. The
                 ' flag stops the hue from being rewritten every pass.
-                If getword <= 30 And gethzz = False And gethza = 0 Then
-                    gethzz = True
-                    getblend = False
+                If battPercent <= 30 And battShown = False And acLine = 0 Then
+                    battShown = True
+                    standardShown = False
                     setcolor(color2, False)
                 End If
             End If
 
             If cx2 = True Then
-                getcall = getsms()
+                unread = getsms()
 
-                If getcall > 0 And gethza1 = False Then
-                    gethza1 = True
-                    getblend = False
+                If unread > 0 And smsShown = False Then
+                    smsShown = True
+                    standardShown = False
                     setcolor(color3, False)
 
                 End If
 
             End If
             If cx3 = True Then
-                getwlanx = getwlan()
-                If getwlanx = True And getgram = False Then
-                    getblend = False
-                    getgram = True
+                wlanOn = getwlan()
+                If wlanOn = True And wlanShown = False Then
+                    standardShown = False
+                    wlanShown = True
                     setcolor(color4, False)
                 End If
 
@@ -64,20 +64,20 @@ Module Module1
 
 
             If cx4 = True Then
-                getbtx = getBT()
-                If getbtx = True And getdiell = False Then
-                    getblend = False
-                    getdiell = True
+                btOn = getBT()
+                If btOn = True And btShown = False Then
+                    standardShown = False
+                    btShown = True
                     setcolor(color5, False)
                 End If
             End If
             ' Events are checked in a fixed order, so when several fire in one pass the last color
             ' set stays.
             If cx5 = True Then
-                getidle = anrufe()
-                If getidle > 0 And getwet = False Then
-                    getblend = False
-                    getwet = True
+                missedCalls = anrufe()
+                If missedCalls > 0 And callsShown = False Then
+                    standardShown = False
+                    callsShown = True
                     setcolor(color6, False)
 
                 End If
@@ -85,12 +85,12 @@ Module Module1
 
 
             ' This restores the default hue once, and only after every event flag has cleared.
-            ' getblend stops a repeat write on each pass.
-            If getblend = False And (gethza1 = False And _
-              getgram = False And getdiell = False And _
-              gethzz = False And getwet = False) Then
+            ' standardShown stops a repeat write on each pass.
+            If standardShown = False And (smsShown = False And _
+              wlanShown = False And btShown = False And _
+              battShown = False And callsShown = False) Then
 
-                getblend = True
+                standardShown = True
                 setcolor(color1, swx)
 
             End If
@@ -99,11 +99,11 @@ Module Module1
 
             ' Flags clear after the restore check, so the default returns one pass, about ten
             ' seconds, after the last event ends.
-            If getcall = 0 Then gethza1 = False
-            If getwlanx = False Then getgram = False
-            If getbtx = False Then getdiell = False
-            If getword > 30 Then gethzz = False
-            If getidle = 0 Then getwet = False
+            If unread = 0 Then smsShown = False
+            If wlanOn = False Then wlanShown = False
+            If btOn = False Then btShown = False
+            If battPercent > 30 Then battShown = False
+            If missedCalls = 0 Then callsShown = False
 
 
             GC.Collect()
@@ -114,18 +114,17 @@ Module Module1
     Function getsms()
         On Error Resume Next
         '------------------------------------------SMS---------------------------------
-        Dim token, smszahl, emailzahl
+        Dim smszahl, emailzahl
 
-        Dim CustomerKey As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\sms\Unread", False)
-        Dim CustomerKey2 As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\OtherEmail\Unread", False)
+        Dim smsKey As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\sms\Unread", False)
+        Dim emailKey As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\OtherEmail\Unread", False)
         ' A missing Count value reads as 0, so it adds nothing to the sum.
-        smszahl = CustomerKey.GetValue("Count", 0)
-        emailzahl = CustomerKey2.GetValue("Count", 0)
-        CustomerKey.Close()
-        CustomerKey2.Close()
-        token = smszahl + emailzahl
+        smszahl = smsKey.GetValue("Count", 0)
+        emailzahl = emailKey.GetValue("Count", 0)
+        smsKey.Close()
+        emailKey.Close()
 
-        Return token
+        Return smszahl + emailzahl
 
     End Function
     Function getwlan() As Boolean
@@ -133,11 +132,11 @@ Module Module1
 
         '------------------------------------------WLAN---------------------------------
         Dim sw, g
-        Dim un As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
+        Dim hardwareKey As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
 
         ' A missing Wifi value reads as -1 and so reports off.
-        g = un.GetValue("Wifi", -1)
-        un.Close()
+        g = hardwareKey.GetValue("Wifi", -1)
+        hardwareKey.Close()
         If g >= 19 Then
             sw = True
         Else
@@ -151,10 +150,10 @@ Module Module1
 
         '------------------------------------------Bluetooth---------------------------------
         Dim sw, g
-        Dim un As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
+        Dim hardwareKey As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
 
-        g = un.GetValue("Bluetooth", -1)
-        un.Close()
+        g = hardwareKey.GetValue("Bluetooth", -1)
+        hardwareKey.Close()
         If g >= 9 Then
             sw = True
         Else
@@ -165,13 +164,13 @@ Module Module1
 
     Function anrufe()
         On Error Resume Next
-        Dim caller, sw
-        Dim un As RegistryKey = Registry.CurrentUser.OpenSubKey("\System\State\Phone", False)
+        Dim missedCalls
+        Dim phoneKey As RegistryKey = Registry.CurrentUser.OpenSubKey("\System\State\Phone", False)
 
         ' A missing value reads as 0: no missed calls.
-        caller = un.GetValue("Missed Call Count", 0)
-        un.Close()
-        Return caller
+        missedCalls = phoneKey.GetValue("Missed Call Count", 0)
+        phoneKey.Close()
+        Return missedCalls
 
     End Function
 
