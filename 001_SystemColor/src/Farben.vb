@@ -34,10 +34,7 @@ Module Farben
         Pfad = cerun501.apath()
 
         Dim ts As IO.StreamReader
-        Dim ts1 As Object
-        Pfad = cerun501.apath()
-        ts1 = Pfad & "color.ini"
-        ts = IO.File.OpenText(ts1)
+        ts = IO.File.OpenText(Pfad & "color.ini")
 
         ' The first line is kept in swx and written back first on save.
         swx = ts.ReadLine
@@ -128,48 +125,45 @@ Module Farben
     ''' when sw is True; pure green (0,255,0) returns 336 and 40.
     ''' </summary>
     Function RGBtoHSV(r, g, b, sw)
-        Dim min, delta, hue1, sat, lig
+        Dim max, min, delta, s, v
         Dim hue As Double
-        Dim d, c
-        ' min ends as the largest of r, g and b, and delta as the smallest.
+        Dim d
         If (r > g) Then
-            min = r
-            delta = g
-        Else
+            max = r
             min = g
-            delta = r
+        Else
+            max = g
+            min = r
         End If
-        If (b > min) Then
+        If (b > max) Then
+            max = b
+        ElseIf (b < min) Then
             min = b
-        ElseIf (b < delta) Then
-            delta = b
         End If
 
-        hue1 = min - delta
-        sat = min + delta
-        lig = min / 255
-        If (min = 0) Then
-            sat = 0
+        delta = max - min
+        v = max / 255
+        If (max = 0) Then
+            s = 0
         Else
-            sat = (hue1 / min)
+            s = (delta / max)
         End If
-        If (hue1 = 0) Then
+        If (delta = 0) Then
             hue = 0
         Else
             ' Degrees per unit of channel difference, so hue * (g - b) stays within ±60.
-            hue = 60 / hue1
+            hue = 60 / delta
         End If
-        c = 360
-        If (min = r) Then
+        If (max = r) Then
             If (g < b) Then
-                d = (360 + hue * (g - b)) / c
+                d = (360 + hue * (g - b)) / 360
             Else
-                d = (hue * (g - b)) / c
+                d = (hue * (g - b)) / 360
             End If
-        ElseIf (min = g) Then
-            d = (120 + hue * (b - r)) / c
-        ElseIf (min = b) Then
-            d = (240 + hue * (r - g)) / c
+        ElseIf (max = g) Then
+            d = (120 + hue * (b - r)) / 360
+        ElseIf (max = b) Then
+            d = (240 + hue * (r - g)) / 360
         Else
             d = 0
         End If
@@ -178,9 +172,9 @@ Module Farben
         If sw = False Then
             RGBtoHSV = Int(d * 240 + 256)
         Else
-            RGBtoHSV = Int(d * 120 * lig)
+            RGBtoHSV = Int(d * 120 * v)
             ' Pure white would otherwise give 0, the same as pure red.
-            If sat = 0 And lig = 1 Then
+            If s = 0 And v = 1 Then
                 RGBtoHSV = 120
             End If
         End If

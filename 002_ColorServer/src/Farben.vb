@@ -5,7 +5,6 @@ Module Farben
     Sub lesencolor()
         On Error Resume Next
         Pfad = apath()
-        Pfad = apath()
         Dim r1, g1, b1, r2, g2, b2, r3, g3, b3, r4, g4, b4, r5, g5, b5, r6, g6, b6
         Dim s As IO.StreamReader
         Dim datei = Pfad & "color.ini"
@@ -69,7 +68,6 @@ Module Farben
             min = b
         End If
         delta = max - min
-        Dim summe = max + min
         v = max / 255
 
 
@@ -86,18 +84,17 @@ Module Farben
             h = 60 / delta
         End If
 
-        Dim h2 = 360
         If max = r Then
             If g < b Then
                 ' Adding 360 keeps red-to-magenta hues positive, so 255,0,128 gives about 0.92.
-                h = (360 + h * (g - b)) / h2
+                h = (360 + h * (g - b)) / 360
             Else
-                h = (h * (g - b)) / h2
+                h = (h * (g - b)) / 360
             End If
         ElseIf max = g Then
-            h = (120 + h * (b - r)) / h2
+            h = (120 + h * (b - r)) / 360
         ElseIf max = b Then
-            h = (240 + h * (r - g)) / h2
+            h = (240 + h * (r - g)) / 360
         Else
             h = 0
         End If
