@@ -232,14 +232,14 @@ Public Class Form1
             z += "Farbe bei bestimmten Ereignissen ändern (optional): Aktivieren Sie das gewünschte Ereignis und wählen Sie "
             z += "rechts die passende Farbe aus. Bitte aktivieren Sie nicht alle Ereignisse, da nicht zu selben Zeit verschiedene "
             z += "Farben gesetzt werden können. "
-            MsgBoxB(z, 32, "Hilfe...")
+            MsgBoxB(z, MB_ICONQUESTION, "Hilfe...")
         Else
             z = "Changing the standart color: Click in the upper color field. The color of the Start and the Menu bar "
             z += "changes immediately resp. after a few seconds. "
             z += "Change color on certain events(optional): Activate the desired event and choose  "
             z += "on the right the suitable color. Please do not activate all events, because at the same time there cannot be set  "
             z += "different colors. "
-            MsgBoxB(z, 32, "Help...")
+            MsgBoxB(z, MB_ICONQUESTION, "Help...")
         End If
     End Sub
 End Class

@@ -100,7 +100,7 @@ Module cerun501
         If MB = MB_ICONASTERISK Then
             x = MB_ICONASTERISK
         End If
-        Dim r As Object = MessageBeep(x)
+        MessageBeep(x)
 
     End Sub
     Public Function datei12(ByVal dateipfad As Object) As Object
@@ -312,12 +312,10 @@ Module cerun501
 
     Public Function VersionOS() As Integer
 
-        Dim g, h, i, j As Object
+        Dim g, h As Object
 
         g = System.Environment.OSVersion.Version.Major
         h = System.Environment.OSVersion.Version.Minor
-        i = System.Environment.OSVersion.Version.Revision
-        j = System.Environment.OSVersion.Version.Build
 
         Dim r As Integer = 0
 
