@@ -116,13 +116,13 @@ Module Module1
         '------------------------------------------SMS---------------------------------
         Dim smszahl, emailzahl
 
-        Dim smsKey As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\sms\Unread", False)
-        Dim emailKey As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\OtherEmail\Unread", False)
+        Dim CustomerKey As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\sms\Unread", False)
+        Dim CustomerKey2 As RegistryKey = Registry.CurrentUser.OpenSubKey("System\State\Messages\OtherEmail\Unread", False)
         ' A missing Count value reads as 0, so it adds nothing to the sum.
-        smszahl = smsKey.GetValue("Count", 0)
-        emailzahl = emailKey.GetValue("Count", 0)
-        smsKey.Close()
-        emailKey.Close()
+        smszahl = CustomerKey.GetValue("Count", 0)
+        emailzahl = CustomerKey2.GetValue("Count", 0)
+        CustomerKey.Close()
+        CustomerKey2.Close()
 
         Return smszahl + emailzahl
 
@@ -132,11 +132,11 @@ Module Module1
 
         '------------------------------------------WLAN---------------------------------
         Dim sw, g
-        Dim hardwareKey As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
+        Dim un As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
 
         ' A missing Wifi value reads as -1 and so reports off.
-        g = hardwareKey.GetValue("Wifi", -1)
-        hardwareKey.Close()
+        g = un.GetValue("Wifi", -1)
+        un.Close()
         If g >= 19 Then
             sw = True
         Else
@@ -150,10 +150,10 @@ Module Module1
 
         '------------------------------------------Bluetooth---------------------------------
         Dim sw, g
-        Dim hardwareKey As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
+        Dim un As RegistryKey = Registry.LocalMachine.OpenSubKey("System\State\Hardware", False)
 
-        g = hardwareKey.GetValue("Bluetooth", -1)
-        hardwareKey.Close()
+        g = un.GetValue("Bluetooth", -1)
+        un.Close()
         If g >= 9 Then
             sw = True
         Else
@@ -165,42 +165,13 @@ Module Module1
     Function anrufe()
         On Error Resume Next
         Dim missedCalls
-        Dim phoneKey As RegistryKey = Registry.CurrentUser.OpenSubKey("\System\State\Phone", False)
+        Dim un As RegistryKey = Registry.CurrentUser.OpenSubKey("\System\State\Phone", False)
 
         ' A missing value reads as 0: no missed calls.
-        missedCalls = phoneKey.GetValue("Missed Call Count", 0)
-        phoneKey.Close()
+        missedCalls = un.GetValue("Missed Call Count", 0)
+        un.Close()
         Return missedCalls
 
     End Function
 
-End Module
-
-Partial Module cerun501
-    Public cx1, cx2, cx3, cx4, cx5 As Boolean
-
-    ''' <summary>
-    ''' The six lines of settings.ini are read in this fixed order and turned into Booleans. If the
-    ''' file or a line cannot be read or converted, that step is skipped and the flag keeps its
-    ''' earlier value.
-    ''' </summary>
-    Public Sub lesenx()
-        On Error Resume Next
-        Pfad = apath()
-        Dim ds As System.IO.StreamReader
-        Dim Datei4 As String
-        Datei4 = Pfad & "settings.ini"
-        ds = New System.IO.StreamReader(Datei4, System.Text.Encoding.Default)
-        cx1 = ds.ReadLine()
-        cx2 = ds.ReadLine()
-        cx3 = ds.ReadLine()
-        cx4 = ds.ReadLine()
-        cx5 = ds.ReadLine()
-        checkx = ds.ReadLine()
-        ds.Close()
-
-
-
-
-    End Sub
 End Module
