@@ -1,4 +1,4 @@
-/* Stand-in for the phone's system library coredll: only the entry points that the jobs reach.
+/* Stand-in for the phone's system library coredll: only the entry points that the programs reach.
    Built as libcoredll.so and libCoredll.so, the names under which Mono looks for it. */
 #include <dirent.h>
 #include <spawn.h>
